@@ -55,4 +55,8 @@ Public Class TrayMenu
         Form1.Activate()
 
     End Sub
+
+    Private Sub ContextMenuStrip1_Closed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripDropDownClosedEventArgs) Handles ContextMenuStrip1.Closed
+        Me.Close()
+    End Sub
 End Class
