@@ -45,7 +45,7 @@ Public Class TrayMenu
         Form1.Server_Stop()
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub ShowToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowToolStripMenuItem.Click
         Form1.ShowInTaskbar = True
         Form1.WindowState = FormWindowState.Normal
 

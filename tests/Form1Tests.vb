@@ -88,7 +88,7 @@ Public Class Form1Tests
         Application.DoEvents()
         Assert.True(Main.NotifyIcon1.Visible)
         MyProject.Forms.TrayMenu.Show()
-        MyProject.Forms.TrayMenu.ToolStripMenuItem1.PerformClick()
+        MyProject.Forms.TrayMenu.ShowToolStripMenuItem.PerformClick()
         Assert.Equal(FormWindowState.Normal, Main.WindowState)
         Assert.True(Main.ShowInTaskbar)
         Assert.False(Main.NotifyIcon1.Visible)
