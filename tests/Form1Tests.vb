@@ -1,5 +1,3 @@
-Imports TCP_Mapper.My
-
 Public Class Form1Tests
 
     Private Main As TCP_Mapper.Form1 = MyProject.Forms.Form1
